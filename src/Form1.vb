@@ -1,0 +1,179 @@
+' Exports the mail of one Outlook inbox subfolder as text files, with attachments in matching
+' folders. The constructor opens Outlook, holds the inbox folder and mirrors its folder tree in
+' TreeView1. The export button checks that a folder node and a target path are set. It then runs
+' the export on the held inbox. The close button ends the MAPI session and quits Outlook before
+' the application exits.
+Public Class Form1
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' This runs after InitializeComponent, because RecurseFolder fills TreeView1 and that
+        ' control must already exist.
+        objOutlook = New Outlook.ApplicationClass
+        objNamespace = objOutlook.GetNamespace("MAPI")
+        objMAPIFolder = objNamespace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox)
+        Dim tn As System.Windows.Forms.TreeNode
+        tn = TreeView1.Nodes.Add("Inbox")
+        RecurseFolder(objMAPIFolder, tn)
+
+    End Sub
+
+    Dim objOutlook As Outlook.Application
+    Dim objNamespace As Outlook.NameSpace
+    ''' <summary>
+    ''' Set once to the inbox in the constructor, and passed to handleFolder on each export.
+    ''' </summary>
+    Dim objMAPIFolder As Outlook.MAPIFolder
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+
+        'check of targetfolder niet leeg is
+        If (TargetFolder.Text.ToString() <> "" And Not TreeView1.SelectedNode Is Nothing) AndAlso TreeView1.SelectedNode.Text.ToString() <> "" Then
+            ' Both values are checked first, because handleFolder reads SelectedNode.Text and
+            ' TargetFolder without further checks.
+            StartExporten()
+        Else
+            MsgBox("Je moet een MailFolder en een Opslaan Folder opgeven")
+        End If
+
+    End Sub
+
+    Public Sub StartExporten()
+
+        MsgBox("Wacht tot U de melding krijgt dat het exporteren gelukt is, Druk op OK om door te gaan.")
+        ' The buttons stay hidden until handleFolder returns, so a second export cannot start
+        ' while one is still running.
+        Me.Button1.Visible = False
+        Me.Button2.Visible = False
+
+        'run het proces
+        handleFolder(objMAPIFolder)
+        Me.Button1.Visible = True
+        Me.Button2.Visible = True
+
+
+        MsgBox("Exporteren Succesvol afgerond")
+    End Sub
+
+    ''' <summary>
+    ''' Looks for the selected node's name only among the direct subfolders of the folder it is
+    ''' given, then saves each item of the match.
+    ''' </summary>
+    Public Function handleFolder(ByVal objMAPIFolder As Outlook.MAPIFolder) As Object
+        Dim strFolder As String = Me.TreeView1.SelectedNode.Text.ToString()
+        Dim strTarget As String = Me.TargetFolder.Text.ToString()
+        Dim subFolders As Outlook.Folders
+        Dim Foldernow As Outlook.MAPIFolder
+        Dim i As Integer
+
+        subFolders = objMAPIFolder.Folders
+        Foldernow = subFolders.GetFirst
+        i = 1
+
+        'loop door de mailfolders
+        While Foldernow.Name <> strFolder And i < objMAPIFolder.Folders.Count + 1
+            Foldernow = subFolders.Item(i)
+            i += 1
+        End While
+
+        If Foldernow.Name = strFolder Then
+            'found
+            Dim iMessage As Outlook.Items
+            Dim omMessage As Outlook.MailItem
+
+            iMessage = Foldernow.Items
+
+            i = 1
+            While i < Foldernow.Items.Count + 1
+
+                'handle_message
+                omMessage = iMessage.Item(i)
+                Dim filename As String
+                ' The stamp joins day, month, year, hour, minute, second and millisecond with no
+                ' separators or zero padding.
+                Dim datumtijd As String = System.DateTime.Now.Day & System.DateTime.Now.Month & System.DateTime.Now.Year & System.DateTime.Now.Hour & System.DateTime.Now.Minute & System.DateTime.Now.Second & System.DateTime.Now.Millisecond
+
+
+                ' TargetFolder ends with a backslash, added in Button2_Click, so plain joining
+                ' gives a full path.
+                filename = strTarget & strFolder & "_" & datumtijd & ".txt"
+
+                'save message
+                omMessage.SaveAs(filename, 0)
+
+                Dim j As Integer
+                Dim msgattach As Outlook.Attachment
+
+                If omMessage.Attachments.Count > 0 Then
+
+                    j = 1
+
+                    Dim map As String
+
+                    map = strTarget & strFolder & "_" & datumtijd
+
+                    ' The folder has the same name as the message's text file without ".txt",
+                    ' which pairs each message with its attachments.
+                    MkDir(map)
+
+                    'save the attachments
+                    While j < omMessage.Attachments.Count + 1
+                        msgattach = omMessage.Attachments.Item(j)
+                        Dim attachName As String = System.IO.Path.GetFileName(msgattach.FileName.ToString())
+                        Dim attachPath As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(map, attachName))
+                        ' The attachment is saved only if its resolved path sits directly inside
+                        ' map. The comparison ignores case and drops a trailing backslash.
+                        If String.Equals(System.IO.Path.GetDirectoryName(attachPath), System.IO.Path.GetFullPath(map).TrimEnd("\"c), StringComparison.OrdinalIgnoreCase) Then
+                            msgattach.SaveAsFile(attachPath)
+                        End If
+                        j += 1
+                    End While
+
+                End If
+
+                i += 1
+            End While
+
+        End If
+    End Function
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        'folderdialog aanopenen
+        Dim result As System.Windows.Forms.DialogResult
+        result = Me.FolderBrowserDialog1.ShowDialog()
+        If result = System.Windows.Forms.DialogResult.OK Then
+            Me.TargetFolder.Text = Me.FolderBrowserDialog1.SelectedPath & "\"
+        End If
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        'cleanup en sluiten
+        objNamespace.Logoff()
+        objOutlook.Quit()
+        Application.Exit()
+    End Sub
+
+
+    ''' <summary>
+    ''' Works depth-first: each Outlook folder becomes a node under its parent's node, so the tree
+    ''' matches the folder nesting.
+    ''' </summary>
+    Private Sub RecurseFolder(ByVal RootFolder As Outlook.MAPIFolder, ByVal parentNode As System.Windows.Forms.TreeNode)
+
+        Dim myMAPIFolder As Outlook.MAPIFolder
+        Dim myMAPITreeNode As System.Windows.Forms.TreeNode
+
+        For Each myMAPIFolder In RootFolder.Folders
+            myMAPITreeNode = New System.Windows.Forms.TreeNode(myMAPIFolder.Name)
+            parentNode.Nodes.Add(myMAPITreeNode)
+            Me.RecurseFolder(myMAPIFolder, myMAPITreeNode)
+        Next
+
+    End Sub
+
+
+End Class
