@@ -94,8 +94,9 @@ Public Class Form1
                 omMessage = iMessage.Item(i)
                 Dim filename As String
                 ' The stamp joins day, month, year, hour, minute, second and millisecond with no
-                ' separators or zero padding.
-                Dim datumtijd As String = System.DateTime.Now.Day & System.DateTime.Now.Month & System.DateTime.Now.Year & System.DateTime.Now.Hour & System.DateTime.Now.Minute & System.DateTime.Now.Second & System.DateTime.Now.Millisecond
+                ' separators or zero padding, then the message's index, so messages saved in the
+                ' same millisecond keep their own text file and attachment folder.
+                Dim datumtijd As String = System.DateTime.Now.Day & System.DateTime.Now.Month & System.DateTime.Now.Year & System.DateTime.Now.Hour & System.DateTime.Now.Minute & System.DateTime.Now.Second & System.DateTime.Now.Millisecond & "_" & i
 
 
                 ' TargetFolder ends with a backslash, added in Button2_Click, so plain joining
