@@ -1,14 +1,15 @@
 ' Stand-in for Microsoft Outlook: a mail read from an .eml file with MimeKit, and its attachments.
 Public Class MailItem
-    Private ReadOnly message As MimeMessage
+    ' Read on first use, as Form1 asks Items for its Count on each pass of its loop.
+    Private ReadOnly message As Lazy(Of MimeMessage)
 
     Friend Sub New(ByVal file As String)
-        message = MimeMessage.Load(file)
+        message = New Lazy(Of MimeMessage)(Function() MimeMessage.Load(file))
     End Sub
 
     Public ReadOnly Property Attachments As OneBasedList(Of Attachment)
         Get
-            Return New OneBasedList(Of Attachment)(From part In message.Attachments.OfType(Of MimePart)() Select New Attachment(part))
+            Return New OneBasedList(Of Attachment)(From part In message.Value.Attachments.OfType(Of MimePart)() Select New Attachment(part))
         End Get
     End Property
 
@@ -17,11 +18,11 @@ Public Class MailItem
     ''' lines, a blank line, then the text body.
     ''' </summary>
     Public Sub SaveAs(ByVal Path As String, ByVal Type As Object)
-        File.WriteAllText(Path, "From: " & message.From.ToString() & vbCrLf &
-                                "To: " & message.To.ToString() & vbCrLf &
-                                "Subject: " & message.Subject & vbCrLf &
-                                "Date: " & message.Headers(HeaderId.Date) & vbCrLf & vbCrLf &
-                                message.TextBody)
+        File.WriteAllText(Path, "From: " & message.Value.From.ToString() & vbCrLf &
+                                "To: " & message.Value.To.ToString() & vbCrLf &
+                                "Subject: " & message.Value.Subject & vbCrLf &
+                                "Date: " & message.Value.Headers(HeaderId.Date) & vbCrLf & vbCrLf &
+                                message.Value.TextBody)
     End Sub
 End Class
 
