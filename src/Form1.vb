@@ -18,6 +18,7 @@ Public Class Form1
         objMAPIFolder = objNamespace.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox)
         Dim tn As System.Windows.Forms.TreeNode
         tn = TreeView1.Nodes.Add("Inbox")
+        tn.Tag = objMAPIFolder
         RecurseFolder(objMAPIFolder, tn)
 
     End Sub
@@ -45,101 +46,99 @@ Public Class Form1
     Public Sub StartExporten()
 
         MsgBox("Wacht tot U de melding krijgt dat het exporteren gelukt is, Druk op OK om door te gaan.")
-        ' The buttons stay hidden until handleFolder returns, so a second export cannot start
-        ' while one is still running.
+        ' The buttons stay hidden until handleFolder returns or fails, so a second export cannot
+        ' start while one is still running.
         Me.Button1.Visible = False
         Me.Button2.Visible = False
 
         'run het proces
-        handleFolder(objMAPIFolder)
-        Me.Button1.Visible = True
-        Me.Button2.Visible = True
+        Try
+            handleFolder(objMAPIFolder)
+        Finally
+            Me.Button1.Visible = True
+            Me.Button2.Visible = True
+        End Try
 
 
         MsgBox("Exporteren Succesvol afgerond")
     End Sub
 
     ''' <summary>
-    ''' Looks for the selected node's name only among the direct subfolders of the folder it is
-    ''' given, then saves each item of the match.
+    ''' Saves each mail of the folder that the selected node holds in its Tag, at any depth of
+    ''' the tree and the inbox itself too. Items that are no mail are skipped.
     ''' </summary>
     Public Function handleFolder(ByVal objMAPIFolder As Outlook.MAPIFolder) As Object
         Dim strFolder As String = Me.TreeView1.SelectedNode.Text.ToString()
         Dim strTarget As String = Me.TargetFolder.Text.ToString()
-        Dim subFolders As Outlook.Folders
         Dim Foldernow As Outlook.MAPIFolder
         Dim i As Integer
 
-        subFolders = objMAPIFolder.Folders
-        Foldernow = subFolders.GetFirst
-        i = 1
+        Foldernow = Me.TreeView1.SelectedNode.Tag
 
-        'loop door de mailfolders
-        While Foldernow.Name <> strFolder And i < objMAPIFolder.Folders.Count + 1
-            Foldernow = subFolders.Item(i)
+        Dim iMessage As Outlook.Items
+        Dim omMessage As Outlook.MailItem
+
+        iMessage = Foldernow.Items
+
+        i = 1
+        While i < Foldernow.Items.Count + 1
+
+            'handle_message
+            omMessage = TryCast(iMessage.Item(i), Outlook.MailItem)
+            If omMessage Is Nothing Then
+                i += 1
+                Continue While
+            End If
+            Dim filename As String
+            ' The stamp joins day, month, year, hour, minute, second and millisecond, each
+            ' zero-padded, then the message's index, so messages saved in the same millisecond
+            ' keep their own text file and attachment folder.
+            Dim datumtijd As String = System.DateTime.Now.ToString("ddMMyyyyHHmmssfff") & "_" & i
+
+
+            ' TargetFolder ends with a backslash, added in Button2_Click, so plain joining
+            ' gives a full path.
+            filename = strTarget & strFolder & "_" & datumtijd & ".txt"
+
+            'save message
+            omMessage.SaveAs(filename, 0)
+
+            Dim j As Integer
+            Dim msgattach As Outlook.Attachment
+
+            If omMessage.Attachments.Count > 0 Then
+
+                j = 1
+
+                Dim map As String
+
+                map = strTarget & strFolder & "_" & datumtijd
+
+                ' The folder has the same name as the message's text file without ".txt",
+                ' which pairs each message with its attachments.
+                MkDir(map)
+
+                'save the attachments
+                While j < omMessage.Attachments.Count + 1
+                    msgattach = omMessage.Attachments.Item(j)
+                    Dim attachName As String = System.IO.Path.GetFileName(msgattach.FileName.ToString())
+                    Dim attachPath As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(map, attachName))
+                    ' The attachment is saved only if its resolved path sits directly inside
+                    ' map. The comparison ignores case and drops a trailing backslash.
+                    If String.Equals(System.IO.Path.GetDirectoryName(attachPath), System.IO.Path.GetFullPath(map).TrimEnd("\"c), StringComparison.OrdinalIgnoreCase) Then
+                        ' A name that an earlier attachment of this message took gets the
+                        ' attachment's index in front, so neither is overwritten.
+                        If System.IO.File.Exists(attachPath) Then attachPath = System.IO.Path.Combine(map, j & "_" & attachName)
+                        msgattach.SaveAsFile(attachPath)
+                    End If
+                    j += 1
+                End While
+
+            End If
+
             i += 1
         End While
 
-        If Foldernow.Name = strFolder Then
-            'found
-            Dim iMessage As Outlook.Items
-            Dim omMessage As Outlook.MailItem
-
-            iMessage = Foldernow.Items
-
-            i = 1
-            While i < Foldernow.Items.Count + 1
-
-                'handle_message
-                omMessage = iMessage.Item(i)
-                Dim filename As String
-                ' The stamp joins day, month, year, hour, minute, second and millisecond with no
-                ' separators or zero padding, then the message's index, so messages saved in the
-                ' same millisecond keep their own text file and attachment folder.
-                Dim datumtijd As String = System.DateTime.Now.Day & System.DateTime.Now.Month & System.DateTime.Now.Year & System.DateTime.Now.Hour & System.DateTime.Now.Minute & System.DateTime.Now.Second & System.DateTime.Now.Millisecond & "_" & i
-
-
-                ' TargetFolder ends with a backslash, added in Button2_Click, so plain joining
-                ' gives a full path.
-                filename = strTarget & strFolder & "_" & datumtijd & ".txt"
-
-                'save message
-                omMessage.SaveAs(filename, 0)
-
-                Dim j As Integer
-                Dim msgattach As Outlook.Attachment
-
-                If omMessage.Attachments.Count > 0 Then
-
-                    j = 1
-
-                    Dim map As String
-
-                    map = strTarget & strFolder & "_" & datumtijd
-
-                    ' The folder has the same name as the message's text file without ".txt",
-                    ' which pairs each message with its attachments.
-                    MkDir(map)
-
-                    'save the attachments
-                    While j < omMessage.Attachments.Count + 1
-                        msgattach = omMessage.Attachments.Item(j)
-                        Dim attachName As String = System.IO.Path.GetFileName(msgattach.FileName.ToString())
-                        Dim attachPath As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(map, attachName))
-                        ' The attachment is saved only if its resolved path sits directly inside
-                        ' map. The comparison ignores case and drops a trailing backslash.
-                        If String.Equals(System.IO.Path.GetDirectoryName(attachPath), System.IO.Path.GetFullPath(map).TrimEnd("\"c), StringComparison.OrdinalIgnoreCase) Then
-                            msgattach.SaveAsFile(attachPath)
-                        End If
-                        j += 1
-                    End While
-
-                End If
-
-                i += 1
-            End While
-
-        End If
     End Function
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -161,7 +160,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Works depth-first: each Outlook folder becomes a node under its parent's node, so the tree
-    ''' matches the folder nesting.
+    ''' matches the folder nesting. Each node holds its folder in Tag, for handleFolder.
     ''' </summary>
     Private Sub RecurseFolder(ByVal RootFolder As Outlook.MAPIFolder, ByVal parentNode As System.Windows.Forms.TreeNode)
 
@@ -170,6 +169,7 @@ Public Class Form1
 
         For Each myMAPIFolder In RootFolder.Folders
             myMAPITreeNode = New System.Windows.Forms.TreeNode(myMAPIFolder.Name)
+            myMAPITreeNode.Tag = myMAPIFolder
             parentNode.Nodes.Add(myMAPITreeNode)
             Me.RecurseFolder(myMAPIFolder, myMAPITreeNode)
         Next

@@ -38,10 +38,11 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ExportSavesEachMailAsTextWithItsAttachmentsBesideIt()
-        Directory.CreateDirectory(Path.Combine(store, "Klanten"))
+        WriteMail(Path.Combine("Klanten", "Archief"), "1.eml", "Archief")
+        WriteMail("", "1.eml", "Inbox")
         WriteMail("Werk", "1.eml", "plain")
         WriteMail("Werk", "2.eml", "report", "rapport.pdf")
-        WriteMail("Werk", "3.eml", "notes", "notities.txt", "..")
+        WriteMail("Werk", "3.eml", "notes", "notities.txt", "..", "notities.txt")
         Dim form As Form1 = OpenForm()
         form.TreeView1.SelectedNode = form.TreeView1.Nodes.Item(0).Nodes.Item(1)
         Dim inbox As Object = GetType(Form1).GetField("objMAPIFolder", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form)
@@ -66,11 +67,18 @@ Public Class Form1Tests
         Assert.Equal(2, folders.Length)
         For Each folder As String In folders
             Assert.Contains(folder & ".txt", texts)
-            For Each file As String In Directory.GetFiles(folder)
-                Assert.Equal("bytes of " & Path.GetFileName(file), IO.File.ReadAllText(file))
-            Next
         Next
-        Assert.Equal({"notities.txt", "rapport.pdf"}, folders.SelectMany(Function(f) Directory.GetFiles(f)).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+        ' The second notities.txt of a mail is saved beside the first, under its index.
+        Dim attachments As IEnumerable(Of String) = folders.SelectMany(Function(f) Directory.GetFiles(f))
+        Assert.Equal({"3_notities.txt", "notities.txt", "rapport.pdf"}, attachments.Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+        Assert.Equal({"bytes of notities.txt", "bytes of notities.txt", "bytes of rapport.pdf"}, attachments.Select(Function(f) File.ReadAllText(f)).OrderBy(Function(f) f))
         Assert.Equal(texts.Length + folders.Length, Directory.GetFileSystemEntries(target).Length)
+
+        ' A nested folder and the Inbox itself are exported from their own nodes.
+        For Each node As TreeNode In {form.TreeView1.Nodes.Item(0).Nodes.Item(0).Nodes.Item(0), form.TreeView1.Nodes.Item(0)}
+            form.TreeView1.SelectedNode = node
+            form.handleFolder(inbox)
+            Assert.Contains("Subject: " & node.Text, File.ReadAllText(Directory.GetFiles(target, node.Text & "_*.txt").Single()))
+        Next
     End Sub
 End Class
