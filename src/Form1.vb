@@ -33,7 +33,7 @@ Public Class Form1
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         'check of targetfolder niet leeg is
-        If (TargetFolder.Text.ToString() <> "" And Not TreeView1.SelectedNode Is Nothing) AndAlso TreeView1.SelectedNode.Text.ToString() <> "" Then
+        If (TargetFolder.Text <> "" And Not TreeView1.SelectedNode Is Nothing) AndAlso TreeView1.SelectedNode.Text <> "" Then
             ' Both values are checked first, because handleFolder reads SelectedNode.Text and
             ' TargetFolder without further checks.
             StartExporten()
@@ -68,8 +68,8 @@ Public Class Form1
     ''' the tree and the inbox itself too. Items that are no mail are skipped.
     ''' </summary>
     Public Function handleFolder(ByVal objMAPIFolder As Outlook.MAPIFolder) As Object
-        Dim strFolder As String = Me.TreeView1.SelectedNode.Text.ToString()
-        Dim strTarget As String = Me.TargetFolder.Text.ToString()
+        Dim strFolder As String = Me.TreeView1.SelectedNode.Text
+        Dim strTarget As String = Me.TargetFolder.Text
         Dim Foldernow As Outlook.MAPIFolder
         Dim i As Integer
 
@@ -121,7 +121,7 @@ Public Class Form1
                 'save the attachments
                 While j < omMessage.Attachments.Count + 1
                     msgattach = omMessage.Attachments.Item(j)
-                    Dim attachName As String = System.IO.Path.GetFileName(msgattach.FileName.ToString())
+                    Dim attachName As String = System.IO.Path.GetFileName(msgattach.FileName)
                     Dim attachPath As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(map, attachName))
                     ' The attachment is saved only if its resolved path sits directly inside
                     ' map. The comparison ignores case and drops a trailing backslash.
