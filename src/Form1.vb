@@ -1,7 +1,7 @@
-' Exports the mail of one Outlook inbox subfolder as text files, with attachments in matching
+' Exports the mail of the inbox or a folder in it as text files, with attachments in matching
 ' folders. The constructor opens Outlook, holds the inbox folder and mirrors its folder tree in
 ' TreeView1. The export button checks that a folder node and a target path are set. It then runs
-' the export on the held inbox. The close button ends the MAPI session and quits Outlook before
+' the export on the node's folder. The close button ends the MAPI session and quits Outlook before
 ' the application exits.
 Public Class Form1
 
