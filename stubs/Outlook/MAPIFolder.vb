@@ -53,10 +53,6 @@ Public Class Folders
         MyBase.New(members)
     End Sub
 
-    Public Function GetFirst() As MAPIFolder
-        Return members.FirstOrDefault()
-    End Function
-
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
         Return members.GetEnumerator()
     End Function
